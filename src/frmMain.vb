@@ -110,7 +110,7 @@ Public Class frmMain
     End Sub
 
 
-    Private Sub Form_Closing(sender As Object, e As FormClosingEventArgs) Handles MyBase.Closing
+    Private Sub Form_Closing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
 
         Try
 

@@ -18,7 +18,7 @@ Public Class frmSystemAbout
 
     End Sub
 
-    Private Sub Form_Closing(sender As Object, e As FormClosingEventArgs) Handles Me.Closing
+    Private Sub Form_Closing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
 
     End Sub
 
@@ -53,7 +53,7 @@ Public Class frmSystemAbout
         Me.Close()
     End Sub
 
-    Private Sub linkWeb_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub linkWeb_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles linkWeb.LinkClicked
 
         ' The label's own text is what gets launched, so editing the text changes the target.
         System.Diagnostics.Process.Start(Me.linkWeb.Text)

@@ -1,0 +1,80 @@
+Option Explicit On
+
+''' <summary>
+''' 정기차 관리: FIX_CAR in a grid, plate search, add, edit, delete, save.
+''' </summary>
+Public Class frmSystemMonthly
+    '-------------------------------------------------------------------------------
+    ' 폼 변수 선언
+    '-------------------------------------------------------------------------------
+    Private SectionName As String = String.Empty
+    Private loTable As DataTable
+
+    Private Sub Form_Load(sender As Object, e As EventArgs) Handles Me.Load
+
+        SectionName = UCase(Me.Name)
+        Call lf_List_Load()
+
+    End Sub
+
+    Private Sub lf_List_Load()
+
+        loTable = gf_Database_Table("SELECT * FROM FIX_CAR WHERE CAR_NUM LIKE @CAR_NUM ORDER BY NO",
+                                    New MySqlParameter("@CAR_NUM", "%" & txtSearch.Text & "%"))
+        grdList.DataSource = loTable
+
+    End Sub
+
+    '-------------------------------------------------------------------------------
+    ' 버튼이벤트 처리 시작
+    '-------------------------------------------------------------------------------
+    Private Sub cmdSearch_Click(sender As Object, e As EventArgs) Handles cmdSearch.Click
+
+        Call lf_List_Load()
+
+    End Sub
+
+    Private Sub cmdAdd_Click(sender As Object, e As EventArgs) Handles cmdAdd.Click
+
+        Dim loRow As DataRow = loTable.NewRow()
+
+        For Each loColumn As DataColumn In loTable.Columns
+            If loColumn.ColumnName <> "NO" Then loRow(loColumn) = String.Empty
+        Next
+        loRow("NOUSE") = "F"
+        loRow("CAR_NUM") = txtSearch.Text
+        loRow("START_DAY") = Format(Today, "yyyy-MM-dd")
+        loRow("END_DAY") = Format(Today.AddYears(1), "yyyy-MM-dd")
+        loRow("GATE_SEL") = CInt(Val(gsGateCode)).ToString
+        loRow("WEEK") = "일,월,화,수,목,금,토"
+        loTable.Rows.Add(loRow)
+
+        grdList.CurrentCell = grdList.Rows(grdList.Rows.Count - 1).Cells("CAR_NUM")
+
+    End Sub
+
+    Private Sub cmdDelete_Click(sender As Object, e As EventArgs) Handles cmdDelete.Click
+
+        For Each loRow As DataGridViewRow In grdList.SelectedRows
+            CType(loRow.DataBoundItem, DataRowView).Row.Delete()
+        Next
+        Call cmdSave_Click(sender, e)
+
+    End Sub
+
+    Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
+
+        grdList.EndEdit()
+        If gf_Database_Save(loTable, "FIX_CAR") Then
+            Call gf_Log_Keep(SectionName, "정기차량 데이터를 저장하였습니다.")
+            Call lf_List_Load()
+        End If
+
+    End Sub
+
+    Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles cmdClose.Click
+
+        Me.Close()
+
+    End Sub
+End Class
