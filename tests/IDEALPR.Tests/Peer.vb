@@ -13,6 +13,7 @@ Public Class Peer
     End Enum
 
     Private ReadOnly loBytes As New List(Of Byte)
+    Private ReadOnly loClients As New List(Of TcpClient)
     Public Listener As TcpListener
     Public Answer As Reply
 
@@ -22,8 +23,15 @@ Public Class Peer
         Listener.Start()
         Background(Sub()
                        While True
-                           Dim loClient As TcpClient = Listener.AcceptTcpClient()
-                           Background(Sub() Serve(loClient.GetStream()))
+                           Try
+                               Dim loClient As TcpClient = Listener.AcceptTcpClient()
+                               SyncLock loClients
+                                   loClients.Add(loClient)
+                               End SyncLock
+                               Background(Sub() Serve(loClient.GetStream()))
+                           Catch ex As Exception
+                               Thread.Sleep(100)
+                           End Try
                        End While
                    End Sub)
     End Sub
@@ -65,6 +73,22 @@ Public Class Peer
             Return loBytes(loBytes.LastIndexOf(2) + 1)
         End SyncLock
     End Function
+
+    ''' <summary>Closes the connections the program made, as a peer that went away.</summary>
+    Public Sub Drop()
+        SyncLock loClients
+            loClients.ForEach(Sub(c) c.Close())
+            loClients.Clear()
+        End SyncLock
+    End Sub
+
+    Public ReadOnly Property Connections As Integer
+        Get
+            SyncLock loClients
+                Return loClients.Count
+            End SyncLock
+        End Get
+    End Property
 
     Public Sub Clear()
         SyncLock loBytes
