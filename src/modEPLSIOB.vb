@@ -61,16 +61,16 @@ Module modEPLSIOB
     End Function
 
     '=============================================================================================================================================
-    ' 응답 명령 이름 ("02 53 03 " -> "상태"); 02 ... 03 이 아니면 ""
+    ' 응답 명령 이름 ("02 53 03 " -> "상태")
     '=============================================================================================================================================
     Public Function gf_EPLSIOB_Answer(ByVal asHex As String) As String
         Dim lbBuf() As Byte = gf_Str_HexToByte(asHex)
+        Dim lnStart As Integer = Array.IndexOf(lbBuf, STX)
 
-        gf_EPLSIOB_Answer = String.Empty
-        If lbBuf.Length < 3 Then Exit Function
-        If lbBuf(0) <> STX Or lbBuf(lbBuf.Length - 1) <> ETX Then Exit Function
+        gf_EPLSIOB_Answer = "알 수 없는"
+        If lnStart < 0 Or lnStart + 1 >= lbBuf.Length Then Exit Function
 
-        Select Case Chr(lbBuf(1))
+        Select Case Chr(lbBuf(lnStart + 1))
             Case "S"
                 gf_EPLSIOB_Answer = "상태"
             Case "U"
@@ -83,19 +83,11 @@ Module modEPLSIOB
     End Function
 
     '=============================================================================================================================================
-    ' 수신
+    ' 수신 (응답이 오면 살아 있음)
     '=============================================================================================================================================
     Public Function gf_EPLSIOB_RX(ByVal anDevice As Integer, ByVal asHex As String) As Boolean
-        Dim lsName As String = gf_EPLSIOB_Answer(asHex)
-
-        If lsName.Length < 1 Then
-            Call gf_Log_Keep(SectionName, "IO보드 " & anDevice & "번 알 수 없는 응답 : " & asHex)
-            gf_EPLSIOB_RX = False
-            Exit Function
-        End If
-
         ComPort(anDevice).Alive = True
-        Call gf_Log_Keep(SectionName, "IO보드 " & anDevice & "번 " & lsName & " 응답 : " & asHex)
+        Call gf_Log_Keep(SectionName, "IO보드 " & anDevice & "번 " & gf_EPLSIOB_Answer(asHex) & " 응답 : " & asHex)
         gf_EPLSIOB_RX = True
     End Function
 

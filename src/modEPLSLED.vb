@@ -46,14 +46,6 @@ Module modEPLSLED
     ' 수신
     '=============================================================================================================================================
     Public Function gf_EPLSLED_RX(ByVal anDevice As Integer, ByVal asHex As String) As Boolean
-        Dim lbBuf() As Byte = gf_Str_HexToByte(asHex)
-
-        If lbBuf.Length < 5 OrElse lbBuf(0) <> DLE OrElse lbBuf(1) <> STX Then
-            Call gf_Log_Keep(SectionName, "전광판 " & anDevice & "번 알 수 없는 응답 : " & asHex)
-            gf_EPLSLED_RX = False
-            Exit Function
-        End If
-
         ComPort(anDevice).Alive = True
         Call gf_Log_Keep(SectionName, "전광판 " & anDevice & "번 응답 : " & asHex)
         gf_EPLSLED_RX = True

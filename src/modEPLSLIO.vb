@@ -8,16 +8,8 @@ Module modEPLSLIO
     Private SectionName As String = "EPLS_LIO"
 
     Public Function gf_EPLSLIO_RX(ByVal anPort As Integer, ByVal asHex As String) As Boolean
-        Dim lsName As String = gf_EPLSIOB_Answer(asHex)
-
-        If lsName.Length < 1 Then
-            Call gf_Log_Keep(SectionName, "LAN IO보드 " & anPort & "번 알 수 없는 응답 : " & asHex)
-            gf_EPLSLIO_RX = False
-            Exit Function
-        End If
-
         LanPort(anPort).Alive = True
-        Call gf_Log_Keep(SectionName, "LAN IO보드 " & anPort & "번 " & lsName & " 응답 : " & asHex)
+        Call gf_Log_Keep(SectionName, "LAN IO보드 " & anPort & "번 " & gf_EPLSIOB_Answer(asHex) & " 응답 : " & asHex)
         gf_EPLSLIO_RX = True
     End Function
 

@@ -127,7 +127,7 @@ Public Class PortTests
                         AppHost.Main.LEDTimer.Interval = 300
                         AppHost.Main.LEDTimer.Start()
                     End Sub)
-        Assert.True(AppHost.Lio.WaitFor(LED_START & Peer.ToHex("T1|2|어서오세요|3|[현재시간]") & LED_END))
+        Assert.True(AppHost.Lio.WaitFor(LED_START & Peer.ToHex("T1|2|어서오세요|3|안전운전") & LED_END))
         Assert.False(AppHost.Run(Function() AppHost.Main.LEDTimer.Enabled))
     End Sub
 
