@@ -6,8 +6,10 @@ cd "$root"
 dotnet build tests/IDEALPR.Tests -c Release -nologo -v q
 out="$root/tests/IDEALPR.Tests/bin/Release/net48"
 rm -rf "$out/Log" "$out/Camera" "$out/Image"
-cp src/IDEALPR.ini "$out/IDEALPR.ini"
-mysql -uroot IDEALPR -e "DELETE FROM FIX_CAR; DELETE FROM FIX_CAR_LIST; DELETE FROM GATE_LOG; DELETE FROM UN_CAR;"
+# The tests use a database of their own, so the station's records stay as they are.
+sed 's/^NAME=IDEALPR$/NAME=IDEALPR_TEST/' src/IDEALPR.ini > "$out/IDEALPR.ini"
+mysql -uroot -e "DROP DATABASE IF EXISTS IDEALPR_TEST"
+sed 's/IDEALPR/IDEALPR_TEST/g' src/Database/IDEALPR.sql | mysql -uroot
 
 serial_pairs "$out"
 trap 'kill $(jobs -p) 2>/dev/null || true' EXIT
