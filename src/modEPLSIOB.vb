@@ -31,12 +31,13 @@ Module modEPLSIOB
         gf_EPLSIOB_Send = lbSend
     End Function
 
-    Private Function lf_EPLSIOB_Frame(ByVal asCommand As String) As Byte()
+    ''' <summary>02 + the command (code page 949) + 03.</summary>
+    Public Function gf_EPLSIOB_Frame(ByVal asCommand As String) As Byte()
         Dim loList As New List(Of Byte)
         loList.Add(STX)
-        loList.AddRange(Encoding.ASCII.GetBytes(asCommand))
+        loList.AddRange(Encoding.GetEncoding(949).GetBytes(asCommand))
         loList.Add(ETX)
-        lf_EPLSIOB_Frame = loList.ToArray()
+        gf_EPLSIOB_Frame = loList.ToArray()
     End Function
 
     '=============================================================================================================================================
@@ -45,19 +46,19 @@ Module modEPLSIOB
     Public Function gf_EPLSIOB_TX_Status(ByVal anDevice As Integer) As Boolean
         ' A LAN IO board must answer this request afresh before the next status poll shows it.
         If gf_LanPort_NullCheck(3) Then LanPort(3).Alive = False
-        gf_EPLSIOB_TX_Status = gf_EPLSIOB_Send(anDevice, lf_EPLSIOB_Frame("S"))
+        gf_EPLSIOB_TX_Status = gf_EPLSIOB_Send(anDevice, gf_EPLSIOB_Frame("S"))
     End Function
 
     Public Function gf_EPLSIOB_TX_GateUp(ByVal anDevice As Integer, ByVal anRelay As Integer) As Boolean
-        gf_EPLSIOB_TX_GateUp = gf_EPLSIOB_Send(anDevice, lf_EPLSIOB_Frame("U" & anRelay))
+        gf_EPLSIOB_TX_GateUp = gf_EPLSIOB_Send(anDevice, gf_EPLSIOB_Frame("U" & anRelay))
     End Function
 
     Public Function gf_EPLSIOB_TX_GateDown(ByVal anDevice As Integer, ByVal anRelay As Integer) As Boolean
-        gf_EPLSIOB_TX_GateDown = gf_EPLSIOB_Send(anDevice, lf_EPLSIOB_Frame("D" & anRelay))
+        gf_EPLSIOB_TX_GateDown = gf_EPLSIOB_Send(anDevice, gf_EPLSIOB_Frame("D" & anRelay))
     End Function
 
     Public Function gf_EPLSIOB_TX_Loop(ByVal anDevice As Integer, ByVal anLoop As Integer, ByVal anValue As Integer) As Boolean
-        gf_EPLSIOB_TX_Loop = gf_EPLSIOB_Send(anDevice, lf_EPLSIOB_Frame("L" & anLoop & anValue))
+        gf_EPLSIOB_TX_Loop = gf_EPLSIOB_Send(anDevice, gf_EPLSIOB_Frame("L" & anLoop & anValue))
     End Function
 
     '=============================================================================================================================================

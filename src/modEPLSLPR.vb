@@ -1,5 +1,3 @@
-Imports System.Text
-
 ''' <summary>
 ''' Host protocol on LAN ports 1 and 2: 02 'D' plate|gate|datetime|file 03 out, 02 'A' 03 back.
 ''' </summary>
@@ -9,13 +7,8 @@ Module modEPLSLPR
     Private SectionName As String = "EPLS_LPR"
 
     Public Function gf_EPLSLPR_TX_Data(ByVal anPort As Integer, ByVal asPlateID As String, ByVal asGate As String, ByVal asDateTime As String, ByVal asFileName As String) As Boolean
-        Dim loList As New List(Of Byte)
-
         Try
-            loList.Add(STX)
-            loList.AddRange(Encoding.GetEncoding(949).GetBytes("D" & asPlateID & "|" & asGate & "|" & asDateTime & "|" & asFileName))
-            loList.Add(ETX)
-            gf_EPLSLPR_TX_Data = LanPort(anPort).DataSend(loList.ToArray())
+            gf_EPLSLPR_TX_Data = LanPort(anPort).DataSend(gf_EPLSIOB_Frame("D" & asPlateID & "|" & asGate & "|" & asDateTime & "|" & asFileName))
         Catch ex As Exception
             Call gf_Log_Keep(SectionName, "호스트 " & anPort & "번 송신에 실패하였습니다.(원인: " & ex.Message & ")")
             gf_EPLSLPR_TX_Data = False

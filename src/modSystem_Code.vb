@@ -27,10 +27,17 @@ Module modSystem_Code
     ' 차량 구분 명칭 (없으면 "")
     '=============================================================================================================================================
     Public Function gf_Code_Class_Name(ByVal asClassID As String) As String
-        gf_Code_Class_Name = String.Empty
-        For Each lsCode As String In gsCodeClass
-            If gf_Str_StrToCode(lsCode) = asClassID Then
-                gf_Code_Class_Name = gf_Str_StrToDesc(lsCode)
+        gf_Code_Class_Name = gf_Code_Name(gsCodeClass, asClassID)
+    End Function
+
+    '=============================================================================================================================================
+    ' "code:name" 목록에서 asCode 의 명칭 (없으면 "")
+    '=============================================================================================================================================
+    Public Function gf_Code_Name(ByVal asList() As String, ByVal asCode As String) As String
+        gf_Code_Name = String.Empty
+        For Each lsCode As String In asList
+            If gf_Str_StrToCode(lsCode) = asCode Then
+                gf_Code_Name = gf_Str_StrToDesc(lsCode)
             End If
         Next
     End Function

@@ -21,10 +21,7 @@ Module modSystem_Gate
             gsGateModeCode = gf_Ini_Read("GATE", "MODE", "1")
             gsGateOpenCode = gf_Ini_Read("GATE", "OPEN", "1")
 
-            gsGateModeName = String.Empty
-            For Each lsCode As String In gsCodeGateModes
-                If gf_Str_StrToCode(lsCode) = gsGateModeCode Then gsGateModeName = gf_Str_StrToDesc(lsCode)
-            Next
+            gsGateModeName = gf_Code_Name(gsCodeGateModes, gsGateModeCode)
 
             gf_Gate_Create = True
         Catch ex As Exception

@@ -22,9 +22,7 @@ Module modSystem_Log
     ' 로그 폴더와 오늘 파일
     '=============================================================================================================================================
     Private Function lf_Log_Path() As String
-        Dim lsFolder As String = Path.Combine(My.Application.Info.DirectoryPath, "Log")
-        Directory.CreateDirectory(lsFolder)
-        lf_Log_Path = Path.Combine(lsFolder, Format(Now(), "yyyyMMdd") & ".log")
+        lf_Log_Path = Path.Combine(My.Application.Info.DirectoryPath, "Log", Format(Now(), "yyyyMMdd") & ".log")
     End Function
 
     '=============================================================================================================================================
@@ -33,7 +31,7 @@ Module modSystem_Log
     Public Function gf_Log_Create() As Boolean
         Try
             loLogList = frmMain.lstLog
-            Call lf_Log_Path()
+            Directory.CreateDirectory(Path.GetDirectoryName(lf_Log_Path()))
             gf_Log_Create = True
         Catch ex As Exception
             gf_Log_Create = False

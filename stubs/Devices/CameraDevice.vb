@@ -11,7 +11,6 @@ Public Class CameraDevice
     Private lsFolder As String
     Private lbOpen As Boolean = False
     Private lbGrab As Boolean = False
-    Private lbTrigger As Boolean = False
     Private loSeen As New HashSet(Of String)
     Private loThread As Thread
 
@@ -51,14 +50,7 @@ Public Class CameraDevice
         Return True
     End Function
 
-    Public Property TriggerMode As Boolean
-        Get
-            Return lbTrigger
-        End Get
-        Set(value As Boolean)
-            lbTrigger = value
-        End Set
-    End Property
+    Public Property TriggerMode As Boolean = False
 
     Public ReadOnly Property IsGrabbing As Boolean
         Get
@@ -75,7 +67,7 @@ Public Class CameraDevice
                     SyncLock loSeen
                         lbNew = loSeen.Add(lsFile)
                     End SyncLock
-                    If lbNew AndAlso lbTrigger AndAlso IsImage(lsFile) Then
+                    If lbNew AndAlso TriggerMode AndAlso IsImage(lsFile) Then
                         Dim loWatch As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
                         WaitWritten(lsFile)
                         RaiseEvent FrameReady(lsFile, loWatch.ElapsedMilliseconds)
