@@ -56,7 +56,7 @@ Public Class frmSystemAbout
     Private Sub linkWeb_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles linkWeb.LinkClicked
 
         ' The label's own text is what gets launched, so editing the text changes the target.
-        System.Diagnostics.Process.Start(Me.linkWeb.Text)
+        Call gf_App_Open(Me.linkWeb.Text)
 
     End Sub
 End Class

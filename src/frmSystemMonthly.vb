@@ -36,39 +36,51 @@ Public Class frmSystemMonthly
 
     Private Sub cmdAdd_Click(sender As Object, e As EventArgs) Handles cmdAdd.Click
 
-        Dim loRow As DataRow = loTable.NewRow()
+        Try
+            Dim loRow As DataRow = loTable.NewRow()
 
-        For Each loColumn As DataColumn In loTable.Columns
-            If loColumn.ColumnName <> "NO" Then loRow(loColumn) = String.Empty
-        Next
-        loRow("NOUSE") = "F"
-        loRow("CAR_NUM") = txtSearch.Text
-        loRow("START_DAY") = Format(Today, "yyyy-MM-dd")
-        loRow("END_DAY") = Format(Today.AddYears(1), "yyyy-MM-dd")
-        loRow("GATE_SEL") = CInt(Val(gsGateCode)).ToString
-        loRow("WEEK") = "일,월,화,수,목,금,토"
-        loTable.Rows.Add(loRow)
+            For Each loColumn As DataColumn In loTable.Columns
+                If loColumn.ColumnName <> "NO" Then loRow(loColumn) = String.Empty
+            Next
+            loRow("NOUSE") = "F"
+            loRow("CAR_NUM") = txtSearch.Text
+            loRow("START_DAY") = Format(Today, "yyyy-MM-dd")
+            loRow("END_DAY") = Format(Today.AddYears(1), "yyyy-MM-dd")
+            loRow("GATE_SEL") = CInt(Val(gsGateCode)).ToString
+            loRow("WEEK") = "일,월,화,수,목,금,토"
+            loTable.Rows.Add(loRow)
 
-        grdList.CurrentCell = grdList.Rows(grdList.Rows.Count - 1).Cells("CAR_NUM")
+            grdList.CurrentCell = grdList.Rows(grdList.Rows.Count - 1).Cells("CAR_NUM")
+        Catch ex As Exception
+            Call gf_Log_Keep(SectionName, "정기차량 추가에 실패하였습니다.(원인: " & ex.Message & ")")
+        End Try
 
     End Sub
 
     Private Sub cmdDelete_Click(sender As Object, e As EventArgs) Handles cmdDelete.Click
 
-        For Each loRow As DataGridViewRow In grdList.SelectedRows
-            CType(loRow.DataBoundItem, DataRowView).Row.Delete()
-        Next
-        Call cmdSave_Click(sender, e)
+        Try
+            For Each loRow As DataGridViewRow In grdList.SelectedRows
+                CType(loRow.DataBoundItem, DataRowView).Row.Delete()
+            Next
+            Call cmdSave_Click(sender, e)
+        Catch ex As Exception
+            Call gf_Log_Keep(SectionName, "정기차량 삭제에 실패하였습니다.(원인: " & ex.Message & ")")
+        End Try
 
     End Sub
 
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
 
-        grdList.EndEdit()
-        If gf_Database_Save(loTable, "FIX_CAR") Then
-            Call gf_Log_Keep(SectionName, "정기차량 데이터를 저장하였습니다.")
-            Call lf_List_Load()
-        End If
+        Try
+            grdList.EndEdit()
+            If gf_Database_Save(loTable, "FIX_CAR") Then
+                Call gf_Log_Keep(SectionName, "정기차량 데이터를 저장하였습니다.")
+                Call lf_List_Load()
+            End If
+        Catch ex As Exception
+            Call gf_Log_Keep(SectionName, "정기차량 저장에 실패하였습니다.(원인: " & ex.Message & ")")
+        End Try
 
     End Sub
 

@@ -36,20 +36,28 @@ Public Class frmSystemRetail
 
     Private Sub cmdDelete_Click(sender As Object, e As EventArgs) Handles cmdDelete.Click
 
-        For Each loRow As DataGridViewRow In grdList.SelectedRows
-            CType(loRow.DataBoundItem, DataRowView).Row.Delete()
-        Next
-        Call cmdSave_Click(sender, e)
+        Try
+            For Each loRow As DataGridViewRow In grdList.SelectedRows
+                CType(loRow.DataBoundItem, DataRowView).Row.Delete()
+            Next
+            Call cmdSave_Click(sender, e)
+        Catch ex As Exception
+            Call gf_Log_Keep(SectionName, "일반차량 삭제에 실패하였습니다.(원인: " & ex.Message & ")")
+        End Try
 
     End Sub
 
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
 
-        grdList.EndEdit()
-        If gf_Database_Save(loTable, "UN_CAR") Then
-            Call gf_Log_Keep(SectionName, "일반차량 데이터를 저장하였습니다.")
-            Call lf_List_Load()
-        End If
+        Try
+            grdList.EndEdit()
+            If gf_Database_Save(loTable, "UN_CAR") Then
+                Call gf_Log_Keep(SectionName, "일반차량 데이터를 저장하였습니다.")
+                Call lf_List_Load()
+            End If
+        Catch ex As Exception
+            Call gf_Log_Keep(SectionName, "일반차량 저장에 실패하였습니다.(원인: " & ex.Message & ")")
+        End Try
 
     End Sub
 

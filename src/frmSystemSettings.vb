@@ -23,21 +23,25 @@ Public Class frmSystemSettings
 
         chkAging.Checked = frmMain.AgingTimer.Enabled
 
-        loTable = New DataTable()
-        loTable.Columns.Add("구분")
-        loTable.Columns.Add("항목")
-        loTable.Columns.Add("설정값")
-        For Each lsLine As String In File.ReadAllLines(gf_Ini_Path(), Encoding.UTF8)
-            lsLine = Trim(lsLine)
-            If lsLine.StartsWith("[") And lsLine.EndsWith("]") Then
-                lsSection = Mid(lsLine, 2, lsLine.Length - 2)
-            ElseIf InStr(lsLine, "=") > 0 Then
-                loTable.Rows.Add(lsSection, Trim(Strings.Left(lsLine, InStr(lsLine, "=") - 1)), Trim(Mid(lsLine, InStr(lsLine, "=") + 1)))
-            End If
-        Next
-        grdList.DataSource = loTable
-        grdList.Columns(0).ReadOnly = True
-        grdList.Columns(1).ReadOnly = True
+        Try
+            loTable = New DataTable()
+            loTable.Columns.Add("구분")
+            loTable.Columns.Add("항목")
+            loTable.Columns.Add("설정값")
+            For Each lsLine As String In File.ReadAllLines(gf_Ini_Path(), Encoding.UTF8)
+                lsLine = Trim(lsLine)
+                If lsLine.StartsWith("[") And lsLine.EndsWith("]") Then
+                    lsSection = Mid(lsLine, 2, lsLine.Length - 2)
+                ElseIf InStr(lsLine, "=") > 0 Then
+                    loTable.Rows.Add(lsSection, Trim(Strings.Left(lsLine, InStr(lsLine, "=") - 1)), Trim(Mid(lsLine, InStr(lsLine, "=") + 1)))
+                End If
+            Next
+            grdList.DataSource = loTable
+            grdList.Columns(0).ReadOnly = True
+            grdList.Columns(1).ReadOnly = True
+        Catch ex As Exception
+            Call gf_Log_Keep(SectionName, "시스템 설정 불러오기에 실패하였습니다.(원인: " & ex.Message & ")")
+        End Try
 
     End Sub
 

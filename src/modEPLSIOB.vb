@@ -13,7 +13,7 @@ Module modEPLSIOB
     Public Const ETX As Byte = &H3
 
     '=============================================================================================================================================
-    ' 프레임 송신 (COM, 설정된 경우 LAN 3 에도)
+    ' 프레임 송신 (COM, 설정된 경우 LAN 3 에도: 끊겼으면 한 번 다시 연결)
     '=============================================================================================================================================
     Public Function gf_EPLSIOB_Send(ByVal anDevice As Integer, ByVal abBuf() As Byte) As Boolean
         Dim lbSend As Boolean = False
@@ -24,7 +24,7 @@ Module modEPLSIOB
             Call gf_Log_Keep(SectionName, "장치 " & anDevice & "번 송신에 실패하였습니다.(원인: " & ex.Message & ")")
         End Try
 
-        If gf_LanPort_NullCheck(3) Then
+        If gf_LanPort_NullCheck(3) AndAlso gf_LanPort_Check(3) Then
             If LanPort(3).DataSend(abBuf) Then lbSend = True
         End If
 
@@ -80,6 +80,12 @@ Module modEPLSIOB
                 gf_EPLSIOB_Answer = "차단기 닫힘"
             Case "L"
                 gf_EPLSIOB_Answer = "루프"
+            Case "P"
+                gf_EPLSIOB_Answer = "전원"
+            Case "B"
+                gf_EPLSIOB_Answer = "밝기"
+            Case "T"
+                gf_EPLSIOB_Answer = "표시"
         End Select
     End Function
 

@@ -51,6 +51,23 @@ Module modSystem_App
     End Function
 
     '=============================================================================================================================================
+    ' 파일이나 주소를 데스크톱 프로그램으로 열기 (Mono 에서는 xdg-open)
+    '=============================================================================================================================================
+    Public Function gf_App_Open(ByVal asTarget As String) As Boolean
+        Try
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                Process.Start("xdg-open", """" & asTarget & """")
+            Else
+                Process.Start(asTarget)
+            End If
+            gf_App_Open = True
+        Catch ex As Exception
+            Call gf_Log_Keep(SectionName, asTarget & " 열기에 실패하였습니다.(원인: " & ex.Message & ")")
+            gf_App_Open = False
+        End Try
+    End Function
+
+    '=============================================================================================================================================
     ' INI 파일
     '=============================================================================================================================================
     Public Function gf_Ini_Path() As String

@@ -10,7 +10,8 @@ Module modSystem_Database
     Public DBConn As MySqlConnection
     Public DBSQL1 As String = String.Empty
     Public DBEXEC As String = String.Empty
-    Public DBRS1 As MySqlDataReader
+    ''' <summary>An empty reader until the first query succeeds, so the callers' Close never meets Nothing.</summary>
+    Public DBRS1 As Common.DbDataReader = New DataTable().CreateDataReader()
     Public DBCmd1 As MySqlCommand
 
     Public gsDBUncar As String = String.Empty
@@ -91,6 +92,7 @@ Module modSystem_Database
             DBConn.Dispose()
             gf_Database_Dispose = True
         Catch ex As Exception
+            Call gf_Log_Keep(SectionName, "데이터베이스 해제에 실패하였습니다.(원인: " & ex.Message & ")")
             gf_Database_Dispose = False
         End Try
     End Function
@@ -98,7 +100,7 @@ Module modSystem_Database
     '=============================================================================================================================================
     ' 조회 (실패하면 aoRS 는 그대로)
     '=============================================================================================================================================
-    Public Function gf_Database_Reader(ByVal asSQL As String, ByRef aoRS As MySqlDataReader, ByRef aoCmd As MySqlCommand) As Boolean
+    Public Function gf_Database_Reader(ByVal asSQL As String, ByRef aoRS As Common.DbDataReader, ByRef aoCmd As MySqlCommand) As Boolean
         Try
             If aoRS IsNot Nothing AndAlso Not aoRS.IsClosed Then aoRS.Close()
 

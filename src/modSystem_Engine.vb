@@ -168,8 +168,8 @@ Module modSystem_Engine
         Dim loOld As Image
 
         Try
-            Using loStream As New MemoryStream(File.ReadAllBytes(gsPlateFilePath))
-                loImage = New Bitmap(Image.FromStream(loStream))
+            Using loStream As New MemoryStream(File.ReadAllBytes(gsPlateFilePath)), loFile As Image = Image.FromStream(loStream)
+                loImage = New Bitmap(loFile)
             End Using
 
             If gnPlateRange = 1 Then

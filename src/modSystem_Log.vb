@@ -9,8 +9,6 @@ Imports System.Text
 Module modSystem_Log
 
     '=============================================================================================================================================
-    Private SectionName As String = "SYSTEM_LOG"
-    '---------------------------------------------------------------------------------------------------------------------------------------------
     Private Const LOG_LIST_MAX As Integer = 1000
 
     Private loLogList As ListBox
@@ -76,13 +74,7 @@ Module modSystem_Log
     ' 오늘 로그 파일 보기
     '=============================================================================================================================================
     Public Function gf_Log_View() As Boolean
-        Try
-            Process.Start(lf_Log_Path())
-            gf_Log_View = True
-        Catch ex As Exception
-            Call gf_Log_Keep(SectionName, "로그 파일 보기에 실패하였습니다.(원인: " & ex.Message & ")")
-            gf_Log_View = False
-        End Try
+        gf_Log_View = gf_App_Open(lf_Log_Path())
     End Function
 
     '=============================================================================================================================================

@@ -5,7 +5,7 @@ set -euo pipefail
 root=$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)
 
 need=()
-for pkg in mono-devel xvfb xauth openbox mariadb-server mariadb-client socat gcc libc6-dev fonts-nanum; do
+for pkg in mono-devel xvfb xauth openbox mariadb-server mariadb-client socat gcc libc6-dev fonts-nanum xdg-utils; do
   dpkg -s "$pkg" >/dev/null 2>&1 || need+=("$pkg")
 done
 if [ ${#need[@]} -gt 0 ]; then

@@ -114,6 +114,25 @@ Public Class PassageTests
     End Sub
 
     <Fact>
+    Public Sub DatabaseDownFromTheStart_ShowStillFillsThePanelAndTheList()
+        ' As at start, before any query has succeeded: a field without a first value is Nothing.
+        AppHost.Run(Sub()
+                        gf_Database_Close()
+                        DBRS1 = Nothing
+                        GetType(modSystem_Database).TypeInitializer.Invoke(Nothing, Nothing)
+                    End Sub)
+        Try
+            Assert.True(Passage("34나5678", "SHOW"))
+            Assert.Equal("미등록|34나5678|34나5678", AppHost.Run(Function() AppHost.Main.txtClass.Text & "|" & AppHost.Main.txtPlateNo.Text & "|" & AppHost.Main.grdList.Item(1, 0).Value))
+        Finally
+            AppHost.Run(Sub()
+                            gf_Database_Create()
+                            gf_Database_Open()
+                        End Sub)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Show_OnlyFillsTheListAndPanel()
         DatabaseTests.AddCar("87가8701")
         Assert.True(Passage("87가8701", "SHOW"))

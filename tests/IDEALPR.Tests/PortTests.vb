@@ -121,6 +121,19 @@ Public Class PortTests
     End Sub
 
     <Fact>
+    Public Sub LanIoBoard_ThatCameBack_IsReconnectedByTheNextSend()
+        AppHost.Lio.Listener.Stop()
+        AppHost.Lio.Drop()
+        Thread.Sleep(200)
+        AppHost.Run(Sub() gf_EPLSIOB_TX_Status(1))
+        AppHost.Lio.Listener.Start()
+        AppHost.Lio.Clear()
+        AppHost.Run(Sub() gf_EPLSIOB_TX_Status(1))
+        Assert.True(AppHost.Lio.WaitFor("02 53 03"))
+        Assert.True(AppHost.WaitFor(Function() LanPort(3).Alive))
+    End Sub
+
+    <Fact>
     Public Sub LedTimer_PutsTheIdleTextBack()
         AppHost.Lio.Clear()
         AppHost.Run(Sub()
