@@ -10,7 +10,7 @@ Imports IDEA_LPR.modSystem_Log
 Public Class clsComPort
 
     ''' <summary>
-    ''' Used with TextBox.Invoke so that DataEvent runs on the UI thread rather than the serial
+    ''' Used with TextBox.BeginInvoke so that DataEvent runs on the UI thread rather than the serial
     ''' event thread.
     ''' </summary>
     Public Delegate Sub DataReceiveDelegate(asStr As String)
@@ -196,6 +196,7 @@ Public Class clsComPort
                 ' new settings, because Open on an open port throws.
                 If lbPortOpen Then
                     .Close()
+                    lbPortOpen = False
                 End If
 
                 .PortName = lsPortName
@@ -224,6 +225,7 @@ Public Class clsComPort
             End With
 
             '-------------------------------------------------------------------------------------------------------------------------------------
+            RemoveHandler ComPort.DataReceived, AddressOf DataReceived
             AddHandler ComPort.DataReceived, AddressOf DataReceived
             '-------------------------------------------------------------------------------------------------------------------------------------
 
@@ -401,11 +403,12 @@ Public Class clsComPort
                                 lsRXData &= lsRes
 
                             Case "03"
-                                ' Blocks this thread until the UI thread has run DataEvent.
+                                ' Queues DataEvent on the UI thread without waiting for it, so a
+                                ' PortClose on that thread cannot hang on this one.
                                 ' lsRXData is not cleared, so bytes after the 03 keep appending
                                 ' until the next 02. If loTxtBox is Nothing or has no handle, the
                                 ' exception skips the rest of this chunk.
-                                loTxtBox.Invoke(New DataReceiveDelegate(AddressOf DataEvent), lsRXData)
+                                loTxtBox.BeginInvoke(New DataReceiveDelegate(AddressOf DataEvent), lsRXData)
                         End Select
 
                     'X485 PORT
@@ -421,7 +424,7 @@ Public Class clsComPort
                                 lsRXData &= "10 " & lsRes
 
                             Case "10 03"
-                                loTxtBox.Invoke(New DataReceiveDelegate(AddressOf DataEvent), lsRXData)
+                                loTxtBox.BeginInvoke(New DataReceiveDelegate(AddressOf DataEvent), lsRXData)
                         End Select
 
                 End Select
@@ -439,7 +442,7 @@ Public Class clsComPort
     '=============================================================================================================================================
     Private Sub DataEvent(asRXData As String)
 
-        ' Runs on the UI thread via Invoke.
+        ' Runs on the UI thread via BeginInvoke.
         gf_Log_Keep(SectionName, "COM포트 " & lnPortIndex & "번 수신 : " & asRXData)
 
 

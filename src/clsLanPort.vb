@@ -188,6 +188,10 @@ Public Class clsLanPort
             Return True
         Catch ex As Exception
 
+            ' The connect deadline is over; a timer left running would fire again every 1500 ms.
+            LanTimer.Stop()
+            lbPortOpen = False
+
             ' Unlike the other failure logs, this one does not include ex.Message.
             gf_Log_Keep(SectionName, "LAN포트 " & lnPortIndex & "번 포트 연결에 실패하였습니다.")
 
@@ -338,7 +342,8 @@ Public Class clsLanPort
             Dim lnIdx As Integer = 0
             Dim lsRes As String = String.Empty
 
-            ' Exceptions, including read timeouts, are swallowed and the loop tries again.
+            ' Read timeouts and the abort from PortClose are swallowed; any other exception is
+            ' logged. Either way the loop tries again.
             Try
 
                 If PortStatus() Then
@@ -377,8 +382,10 @@ Public Class clsLanPort
                     Exit While
                 End If
 
+            Catch ex As IO.IOException
+            Catch ex As ThreadAbortException
             Catch ex As Exception
-
+                gf_Log_Keep(SectionName, "LAN포트 " & lnPortIndex & "번 수신에 실패하였습니다.(원인: " & ex.Message & ")")
             End Try
         End While
     End Sub

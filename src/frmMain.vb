@@ -308,14 +308,14 @@ Public Class frmMain
             Call CameraPort.CameraTriggerStop()
             Call CameraPort.CameraClose()
 
+            Call gf_EPLSLED_TX_PowerOff(2)
+
             Call ComPort(1).PortClose()
             Call ComPort(2).PortClose()
 
             Call LanPort(1).PortClose()
             Call LanPort(2).PortClose()
             Call LanPort(3).PortClose()
-
-            Call gf_EPLSLED_TX_PowerOff(2)
 
             CheckTimer.Stop()
             AliveTimer.Stop()
@@ -359,6 +359,7 @@ Public Class frmMain
             Call LanPort(2).PortOpen()
             Call LanPort(3).PortOpen()
 
+            Call gf_EPLSLED_TX_PowerOn(2)
             Call gf_Display_Keep()
 
             Call CameraPort.CameraTriggerStop()

@@ -113,11 +113,22 @@ Public Class PortTests
         AppHost.Host2.Drop()
         Thread.Sleep(200)
         Assert.False(AppHost.Run(Function() gf_LanPort_Check(2)))
+        Assert.False(AppHost.Run(Function() LanPort(2).Status))
         AppHost.Host2.Listener.Start()
         Assert.True(AppHost.Run(Function() gf_LanPort_Check(2)))
         Assert.True(AppHost.WaitFor(Function() AppHost.Host2.Connections = 1))
         AppHost.Run(Sub() gf_LanPort_SetAlive(2, AppHost.Main.picHost2, False))
         Assert.True(AppHost.Run(Function() AppHost.Main.picHost2.Image Is AppHost.Main.picIco4.Image))
+    End Sub
+
+    <Fact>
+    Public Sub ComPort_ReopenThatFails_IsReportedClosed()
+        Assert.Equal("FFT", AppHost.Run(Function()
+                                           ComPort(1).PortName = "COM9"
+                                           Dim lsResult As String = Left(CStr(ComPort(1).PortOpen()), 1) & Left(CStr(ComPort(1).Status), 1)
+                                           ComPort(1).PortName = "COM1"
+                                           Return lsResult & Left(CStr(ComPort(1).PortOpen()), 1)
+                                       End Function))
     End Sub
 
     <Fact>

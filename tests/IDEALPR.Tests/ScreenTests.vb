@@ -144,7 +144,9 @@ Public Class ScreenTests
     Public Sub Settings_SavedAndApplied_TitleAndHostFollow()
         Dim loHost As New Peer(17012, Peer.Reply.Host)
         Try
+            AppHost.Com2.Clear()
             SaveSettings("새 입구", "17012")
+            Assert.True(AppHost.Com2.WaitFor("10 02 50 30 10 03 10 02 50 31 10 03"))
             Assert.EndsWith("[새 입구] [자동]", AppHost.Run(Function() AppHost.Main.labTitle.Text))
             Assert.Equal("새 입구", AppHost.Run(Function() gf_Ini_Read("GATE", "NAME", "")))
             Assert.True(AppHost.WaitFor(Function() loHost.Connections = 1))
