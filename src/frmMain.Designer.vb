@@ -90,7 +90,7 @@ Partial Class frmMain
         Me.data_plate_speed = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.labListName = New System.Windows.Forms.Label()
         Me.labListFrame = New System.Windows.Forms.Label()
-        Me.cmdTryIcon = New System.Windows.Forms.Button()
+        Me.cmdTrayIcon = New System.Windows.Forms.Button()
         Me.cmdLock = New System.Windows.Forms.Button()
         Me.panHost = New System.Windows.Forms.Panel()
         Me.labHostName = New System.Windows.Forms.Label()
@@ -889,15 +889,15 @@ Partial Class frmMain
         Me.labListFrame.TabIndex = 49
         Me.labListFrame.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        'cmdTryIcon
+        'cmdTrayIcon
         '
-        Me.cmdTryIcon.FlatStyle = System.Windows.Forms.FlatStyle.Flat
-        Me.cmdTryIcon.Image = CType(resources.GetObject("cmdTryIcon.Image"), System.Drawing.Image)
-        Me.cmdTryIcon.Location = New System.Drawing.Point(976, 10)
-        Me.cmdTryIcon.Name = "cmdTryIcon"
-        Me.cmdTryIcon.Size = New System.Drawing.Size(24, 24)
-        Me.cmdTryIcon.TabIndex = 145
-        Me.cmdTryIcon.UseVisualStyleBackColor = True
+        Me.cmdTrayIcon.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.cmdTrayIcon.Image = CType(resources.GetObject("cmdTrayIcon.Image"), System.Drawing.Image)
+        Me.cmdTrayIcon.Location = New System.Drawing.Point(976, 10)
+        Me.cmdTrayIcon.Name = "cmdTrayIcon"
+        Me.cmdTrayIcon.Size = New System.Drawing.Size(24, 24)
+        Me.cmdTrayIcon.TabIndex = 145
+        Me.cmdTrayIcon.UseVisualStyleBackColor = True
         '
         'cmdLock
         '
@@ -1141,7 +1141,7 @@ Partial Class frmMain
         Me.Controls.Add(Me.txtComport1)
         Me.Controls.Add(Me.panHost)
         Me.Controls.Add(Me.cmdLock)
-        Me.Controls.Add(Me.cmdTryIcon)
+        Me.Controls.Add(Me.cmdTrayIcon)
         Me.Controls.Add(Me.panList)
         Me.Controls.Add(Me.cmdRetail)
         Me.Controls.Add(Me.cmdMonthly)
@@ -1260,7 +1260,7 @@ Partial Class frmMain
     Friend WithEvents grdList As System.Windows.Forms.DataGridView
     Friend WithEvents labListName As System.Windows.Forms.Label
     Friend WithEvents labListFrame As System.Windows.Forms.Label
-    Friend WithEvents cmdTryIcon As System.Windows.Forms.Button
+    Friend WithEvents cmdTrayIcon As System.Windows.Forms.Button
     Friend WithEvents cmdLock As System.Windows.Forms.Button
     Friend WithEvents data_time As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents data_plate_id As System.Windows.Forms.DataGridViewTextBoxColumn

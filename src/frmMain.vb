@@ -22,7 +22,7 @@ Public Class frmMain
     Public WithEvents AgingTimer As System.Windows.Forms.Timer
     Public WithEvents AutoRawTimer As System.Windows.Forms.Timer
     Public WithEvents LEDTimer As System.Windows.Forms.Timer
-    Public WithEvents TryIcon As NotifyIcon
+    Public WithEvents TrayIcon As NotifyIcon
 
     Private Sub Form_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
@@ -95,9 +95,9 @@ Public Class frmMain
             AutoRawTimer.Interval = 300000
             AutoRawTimer.Stop()
 
-            TryIcon = New NotifyIcon()
-            TryIcon.Icon = Me.Icon
-            TryIcon.Text = Me.Text
+            TrayIcon = New NotifyIcon()
+            TrayIcon.Icon = Me.Icon
+            TrayIcon.Text = Me.Text
 
             Call gf_Log_Keep(SectionName, "시스템 로드에 성공하였습니다.")
 
@@ -657,17 +657,17 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub cmdTryIcon_Click(sender As Object, e As EventArgs) Handles cmdTryIcon.Click
+    Private Sub cmdTrayIcon_Click(sender As Object, e As EventArgs) Handles cmdTrayIcon.Click
 
-        TryIcon.Visible = True
+        TrayIcon.Visible = True
 
         Me.Visible = False
 
     End Sub
 
-    Private Sub TryIcon_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles TryIcon.MouseDoubleClick
+    Private Sub TrayIcon_MouseDoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles TrayIcon.MouseDoubleClick
 
-        TryIcon.Visible = False
+        TrayIcon.Visible = False
 
         Me.Visible = True
 

@@ -26,7 +26,7 @@ Partial Class frmSystemAbout
         Me.Label1 = New System.Windows.Forms.Label()
         Me.labAppGuide2 = New System.Windows.Forms.Label()
         Me.labAppGuide1 = New System.Windows.Forms.Label()
-        Me.labAppCoryright = New System.Windows.Forms.Label()
+        Me.labAppCopyright = New System.Windows.Forms.Label()
         Me.txtAppMade = New System.Windows.Forms.Label()
         Me.labAppMade = New System.Windows.Forms.Label()
         Me.txtAppPath = New System.Windows.Forms.Label()
@@ -72,14 +72,14 @@ Partial Class frmSystemAbout
         Me.labAppGuide1.TabIndex = 81
         Me.labAppGuide1.Text = "경고 : 본 프로그램은 제품은 저작권법 협약의 보호를 받습니다. "
         '
-        'labAppCoryright
+        'labAppCopyright
         '
-        Me.labAppCoryright.AutoSize = True
-        Me.labAppCoryright.Location = New System.Drawing.Point(27, 198)
-        Me.labAppCoryright.Name = "labAppCoryright"
-        Me.labAppCoryright.Size = New System.Drawing.Size(326, 12)
-        Me.labAppCoryright.TabIndex = 80
-        Me.labAppCoryright.Text = "Copyright ⓒ 2018 Quaritia Corporation. All rights reserved."
+        Me.labAppCopyright.AutoSize = True
+        Me.labAppCopyright.Location = New System.Drawing.Point(27, 198)
+        Me.labAppCopyright.Name = "labAppCopyright"
+        Me.labAppCopyright.Size = New System.Drawing.Size(326, 12)
+        Me.labAppCopyright.TabIndex = 80
+        Me.labAppCopyright.Text = "Copyright ⓒ 2018 Quaritia Corporation. All rights reserved."
         '
         'txtAppMade
         '
@@ -229,7 +229,7 @@ Partial Class frmSystemAbout
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.labAppGuide2)
         Me.Controls.Add(Me.labAppGuide1)
-        Me.Controls.Add(Me.labAppCoryright)
+        Me.Controls.Add(Me.labAppCopyright)
         Me.Controls.Add(Me.txtAppMade)
         Me.Controls.Add(Me.labAppMade)
         Me.Controls.Add(Me.txtAppPath)
@@ -256,7 +256,7 @@ Partial Class frmSystemAbout
     Friend WithEvents Label1 As Label
     Friend WithEvents labAppGuide2 As Label
     Friend WithEvents labAppGuide1 As Label
-    Friend WithEvents labAppCoryright As Label
+    Friend WithEvents labAppCopyright As Label
     Friend WithEvents txtAppMade As Label
     Friend WithEvents labAppMade As Label
     Friend WithEvents txtAppPath As Label

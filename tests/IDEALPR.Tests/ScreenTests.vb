@@ -33,13 +33,13 @@ Public Class ScreenTests
     <Fact>
     Public Sub Tray_HidesTheWindow_DoubleClickBringsItBack()
         Assert.Equal("FalseTrue", AppHost.Run(Function()
-                                                  AppHost.Main.cmdTryIcon.PerformClick()
-                                                  Return AppHost.Main.Visible.ToString & AppHost.Main.TryIcon.Visible
+                                                  AppHost.Main.cmdTrayIcon.PerformClick()
+                                                  Return AppHost.Main.Visible.ToString & AppHost.Main.TrayIcon.Visible
                                               End Function))
         Assert.Equal("TrueFalse", AppHost.Run(Function()
-                                                  GetType(frmMain).GetMethod("TryIcon_MouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                                                      Invoke(AppHost.Main, {AppHost.Main.TryIcon, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)})
-                                                  Return AppHost.Main.Visible.ToString & AppHost.Main.TryIcon.Visible
+                                                  GetType(frmMain).GetMethod("TrayIcon_MouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                                                      Invoke(AppHost.Main, {AppHost.Main.TrayIcon, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)})
+                                                  Return AppHost.Main.Visible.ToString & AppHost.Main.TrayIcon.Visible
                                               End Function))
     End Sub
 
