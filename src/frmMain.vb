@@ -13,7 +13,6 @@ Public Class frmMain
     Dim SectionName As String = String.Empty
 
     Dim lbShow As Boolean = False
-    Dim lbLoad As Boolean = False
 
     Public WithEvents FormTimer As System.Windows.Forms.Timer
     Public WithEvents CheckTimer As System.Windows.Forms.Timer

@@ -120,19 +120,18 @@ Module modDB_FIX_CAR
 
     ''' <summary>
     ''' Finds a season-pass vehicle and fills T_FIX_CAR from the first matching row. Both strings
-    ''' must be non-empty, even in mode 0 where asData2 is not used. Failures without an exception
+    ''' must be non-empty, even in mode 0 where asPlateNo is not used. Failures without an exception
     ''' return False without logging.
     ''' </summary>
-    Public Function gf_Fix_Car_Find(ByVal asData1 As String, ByVal asData2 As String, ByVal anMode As Integer) As Boolean
+    Public Function gf_Fix_Car_Find(ByVal asPlateID As String, ByVal asPlateNo As String, ByVal anMode As Integer) As Boolean
 
         Dim lbFind As Boolean = False
-        Dim lsFind As String = String.Empty
 
 
-        If Len(asData1) < 1 Then
+        If Len(asPlateID) < 1 Then
             gf_Fix_Car_Find = False
             Exit Function
-        ElseIf Len(asData2) < 1 Then
+        ElseIf Len(asPlateNo) < 1 Then
             gf_Fix_Car_Find = False
             Exit Function
         End If
@@ -142,32 +141,32 @@ Module modDB_FIX_CAR
             DBSQL1 = DBSQL1 & vbCrLf & "SELECT *"
             DBSQL1 = DBSQL1 & vbCrLf & "  FROM FIX_CAR"
 
-            ' Mode 0 is an exact match on asData1. Any mode other than 0 or 1 adds no WHERE
+            ' Mode 0 is an exact match on asPlateID. Any mode other than 0 or 1 adds no WHERE
             ' clause, so the first row of the whole table is taken.
             Select Case anMode
                 Case 0
-                    DBSQL1 = DBSQL1 & vbCrLf & " WHERE CAR_NUM              = '" & SqlText(asData1) & "'"
+                    DBSQL1 = DBSQL1 & vbCrLf & " WHERE CAR_NUM              = '" & SqlText(asPlateID) & "'"
                 Case 1
-                    ' The length of asData1 picks the prefix width, but both the prefix and the
-                    ' suffix are taken from asData2. Left and Right return the whole string when
+                    ' The length of asPlateID picks the prefix width, but both the prefix and the
+                    ' suffix are taken from asPlateNo. Left and Right return the whole string when
                     ' it is shorter than the count.
-                    If Len(asData1) = 9 Then
-                        ' For a 9-character asData1, characters 3 and 4 of the stored plate must
-                        ' start with the first two characters of asData2, and the plate must end
+                    If Len(asPlateID) = 9 Then
+                        ' For a 9-character asPlateID, characters 3 and 4 of the stored plate must
+                        ' start with the first two characters of asPlateNo, and the plate must end
                         ' with its last four.
-                        DBSQL1 = DBSQL1 & vbCrLf & " WHERE SUBSTR(CAR_NUM, 3, 2)    LIKE  '" & SqlText(Left(asData2, 2)) & "%'"
-                        DBSQL1 = DBSQL1 & vbCrLf & "   AND CAR_NUM                  LIKE '%" & SqlText(Right(asData2, 4)) & "'"
-                    ElseIf Len(asData1) = 8 Then
-                        ' For an 8-character asData1 and asData2 = "12345678", this gives CAR_NUM
+                        DBSQL1 = DBSQL1 & vbCrLf & " WHERE SUBSTR(CAR_NUM, 3, 2)    LIKE  '" & SqlText(Left(asPlateNo, 2)) & "%'"
+                        DBSQL1 = DBSQL1 & vbCrLf & "   AND CAR_NUM                  LIKE '%" & SqlText(Right(asPlateNo, 4)) & "'"
+                    ElseIf Len(asPlateID) = 8 Then
+                        ' For an 8-character asPlateID and asPlateNo = "12345678", this gives CAR_NUM
                         ' LIKE '123%' AND CAR_NUM LIKE '%5678'.
-                        DBSQL1 = DBSQL1 & vbCrLf & " WHERE CAR_NUM                  LIKE  '" & SqlText(Left(asData2, 3)) & "%'"
-                        DBSQL1 = DBSQL1 & vbCrLf & "   AND CAR_NUM                  LIKE '%" & SqlText(Right(asData2, 4)) & "'"
-                    ElseIf Len(asData1) = 7 Then
-                        DBSQL1 = DBSQL1 & vbCrLf & " WHERE CAR_NUM                  LIKE  '" & SqlText(Left(asData2, 2)) & "%'"
-                        DBSQL1 = DBSQL1 & vbCrLf & "   AND CAR_NUM                  LIKE '%" & SqlText(Right(asData2, 4)) & "'"
+                        DBSQL1 = DBSQL1 & vbCrLf & " WHERE CAR_NUM                  LIKE  '" & SqlText(Left(asPlateNo, 3)) & "%'"
+                        DBSQL1 = DBSQL1 & vbCrLf & "   AND CAR_NUM                  LIKE '%" & SqlText(Right(asPlateNo, 4)) & "'"
+                    ElseIf Len(asPlateID) = 7 Then
+                        DBSQL1 = DBSQL1 & vbCrLf & " WHERE CAR_NUM                  LIKE  '" & SqlText(Left(asPlateNo, 2)) & "%'"
+                        DBSQL1 = DBSQL1 & vbCrLf & "   AND CAR_NUM                  LIKE '%" & SqlText(Right(asPlateNo, 4)) & "'"
                     Else
-                        DBSQL1 = DBSQL1 & vbCrLf & " WHERE CAR_NUM                  LIKE  '" & SqlText(Left(asData2, 2)) & "%'"
-                        DBSQL1 = DBSQL1 & vbCrLf & "   AND CAR_NUM                  LIKE '%" & SqlText(Right(asData2, 4)) & "'"
+                        DBSQL1 = DBSQL1 & vbCrLf & " WHERE CAR_NUM                  LIKE  '" & SqlText(Left(asPlateNo, 2)) & "%'"
+                        DBSQL1 = DBSQL1 & vbCrLf & "   AND CAR_NUM                  LIKE '%" & SqlText(Right(asPlateNo, 4)) & "'"
                     End If
             End Select
 

@@ -55,9 +55,6 @@ Module modDB_Gate_Log
     ''' </summary>
     Public Function gf_DB_Gate_Log_Save() As Boolean
 
-        Dim lsSaveTime As String = String.Empty
-
-        lsSaveTime = Format(Now(), "yyyy-MM-dd HH:mm:ss")
         Try
 
             With T_GATE_LOG
