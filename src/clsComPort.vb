@@ -300,9 +300,7 @@ Public Class clsComPort
                 ' Encoding.Default is the system ANSI code page, so the same text can become
                 ' different bytes on machines with other locale settings.
                 lbBuf = System.Text.Encoding.Default.GetBytes(asText)
-                If lbPortOpen Then
-                    ComPort.Write(lbBuf, 0, lbBuf.Count)
-                End If
+                ComPort.Write(lbBuf, 0, lbBuf.Count)
 
                 ' Logs the text as given, not as hex.
                 gf_Log_Keep(SectionName, "COM포트 " & lnPortIndex & "번 문자 송신 : " & asText)
@@ -327,25 +325,19 @@ Public Class clsComPort
     '=============================================================================================================================================
     Function DataSend(abBuf() As Byte) As Boolean
         Dim lnIdx As Integer
-        Dim lsTemp As String
 
         Try
             ' A Nothing buffer throws on Count and is reported as False.
             If lbPortOpen Then
-                If lbPortOpen Then
-                    ComPort.Write(abBuf, 0, abBuf.Count)
-                End If
+                ComPort.Write(abBuf, 0, abBuf.Count)
 
-
-                lsTemp = String.Empty
                 ' Holds only the hex of the most recent buffer. An empty array writes nothing and
                 ' logs an empty hex string.
                 lsTXData = String.Empty
                 For lnIdx = 0 To UBound(abBuf)
 
                     ' Two-digit uppercase hex plus a space: 2 becomes "02 ", 171 becomes "AB ".
-                    lsTemp = Right("00" & Hex(abBuf(lnIdx)), 2) & Space(1)
-                    lsTXData &= lsTemp
+                    lsTXData &= Right("00" & Hex(abBuf(lnIdx)), 2) & Space(1)
                 Next
 
                 gf_Log_Keep(SectionName, "COM포트 " & lnPortIndex & "번 송신 : " & lsTXData)

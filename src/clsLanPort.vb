@@ -305,7 +305,6 @@ Public Class clsLanPort
     '=============================================================================================================================================
     Function DataSend(abBuf() As Byte) As Boolean
         Dim lnIdx As Integer
-        Dim lsTemp As String
 
         Try
             ' Unlike DataWrite, this checks the socket itself before writing.
@@ -313,12 +312,9 @@ Public Class clsLanPort
                 LanStream.Write(abBuf, 0, abBuf.Length)
                 LanStream.Flush()
 
-                lnIdx = 0
-                lsTemp = String.Empty
                 lsTXData = String.Empty
                 For lnIdx = 0 To UBound(abBuf)
-                    lsTemp = Right("00" & Hex(abBuf(lnIdx)), 2) & Space(1)
-                    lsTXData &= lsTemp
+                    lsTXData &= Right("00" & Hex(abBuf(lnIdx)), 2) & Space(1)
                 Next
 
                 gf_Log_Keep(SectionName, "LAN포트 " & lnPortIndex & "번 포트 송신 : " & lsTXData)
