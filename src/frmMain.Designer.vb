@@ -45,22 +45,22 @@ Partial Class frmMain
         Me.lstLog = New System.Windows.Forms.ListBox()
         Me.labLogFrame = New System.Windows.Forms.Label()
         Me.panPlate = New System.Windows.Forms.Panel()
-        Me.labClass = New System.Windows.Forms.Label()
+        Me.labName = New System.Windows.Forms.Label()
         Me.txtName = New System.Windows.Forms.Label()
         Me.txtType = New System.Windows.Forms.Label()
         Me.txtHeight = New System.Windows.Forms.Label()
-        Me.labLux = New System.Windows.Forms.Label()
+        Me.labHeight = New System.Windows.Forms.Label()
         Me.labType = New System.Windows.Forms.Label()
         Me.txtClass = New System.Windows.Forms.Label()
         Me.txtPlateNo = New System.Windows.Forms.Label()
         Me.txtWidth = New System.Windows.Forms.Label()
         Me.txtSpeed = New System.Windows.Forms.Label()
         Me.labPlateName = New System.Windows.Forms.Label()
-        Me.labHeight = New System.Windows.Forms.Label()
+        Me.labPlateNo = New System.Windows.Forms.Label()
         Me.labWidth = New System.Windows.Forms.Label()
         Me.labSpeed = New System.Windows.Forms.Label()
         Me.labPlateFrame = New System.Windows.Forms.Label()
-        Me.labName = New System.Windows.Forms.Label()
+        Me.labClass = New System.Windows.Forms.Label()
         Me.txtLanport2 = New System.Windows.Forms.TextBox()
         Me.txtLanport1 = New System.Windows.Forms.TextBox()
         Me.txtCamera = New System.Windows.Forms.TextBox()
@@ -334,38 +334,38 @@ Partial Class frmMain
         'panPlate
         '
         Me.panPlate.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.panPlate.Controls.Add(Me.labClass)
+        Me.panPlate.Controls.Add(Me.labName)
         Me.panPlate.Controls.Add(Me.txtName)
         Me.panPlate.Controls.Add(Me.txtType)
         Me.panPlate.Controls.Add(Me.txtHeight)
-        Me.panPlate.Controls.Add(Me.labLux)
+        Me.panPlate.Controls.Add(Me.labHeight)
         Me.panPlate.Controls.Add(Me.labType)
         Me.panPlate.Controls.Add(Me.txtClass)
         Me.panPlate.Controls.Add(Me.txtPlateNo)
         Me.panPlate.Controls.Add(Me.txtWidth)
         Me.panPlate.Controls.Add(Me.txtSpeed)
         Me.panPlate.Controls.Add(Me.labPlateName)
-        Me.panPlate.Controls.Add(Me.labHeight)
+        Me.panPlate.Controls.Add(Me.labPlateNo)
         Me.panPlate.Controls.Add(Me.labWidth)
         Me.panPlate.Controls.Add(Me.labSpeed)
         Me.panPlate.Controls.Add(Me.labPlateFrame)
-        Me.panPlate.Controls.Add(Me.labName)
+        Me.panPlate.Controls.Add(Me.labClass)
         Me.panPlate.Location = New System.Drawing.Point(658, 153)
         Me.panPlate.Name = "panPlate"
         Me.panPlate.Size = New System.Drawing.Size(341, 105)
         Me.panPlate.TabIndex = 133
         '
-        'labClass
+        'labName
         '
-        Me.labClass.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
-        Me.labClass.Font = New System.Drawing.Font("굴림", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(129, Byte))
-        Me.labClass.ForeColor = System.Drawing.Color.White
-        Me.labClass.Location = New System.Drawing.Point(10, 45)
-        Me.labClass.Name = "labClass"
-        Me.labClass.Size = New System.Drawing.Size(60, 15)
-        Me.labClass.TabIndex = 101
-        Me.labClass.Text = "차량"
-        Me.labClass.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.labName.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.labName.Font = New System.Drawing.Font("굴림", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(129, Byte))
+        Me.labName.ForeColor = System.Drawing.Color.White
+        Me.labName.Location = New System.Drawing.Point(10, 45)
+        Me.labName.Name = "labName"
+        Me.labName.Size = New System.Drawing.Size(60, 15)
+        Me.labName.TabIndex = 101
+        Me.labName.Text = "차량"
+        Me.labName.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'txtName
         '
@@ -400,17 +400,17 @@ Partial Class frmMain
         Me.txtHeight.TabIndex = 101
         Me.txtHeight.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        'labLux
+        'labHeight
         '
-        Me.labLux.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
-        Me.labLux.Font = New System.Drawing.Font("굴림", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(129, Byte))
-        Me.labLux.ForeColor = System.Drawing.Color.White
-        Me.labLux.Location = New System.Drawing.Point(171, 62)
-        Me.labLux.Name = "labLux"
-        Me.labLux.Size = New System.Drawing.Size(60, 15)
-        Me.labLux.TabIndex = 56
-        Me.labLux.Text = "높이"
-        Me.labLux.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.labHeight.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.labHeight.Font = New System.Drawing.Font("굴림", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(129, Byte))
+        Me.labHeight.ForeColor = System.Drawing.Color.White
+        Me.labHeight.Location = New System.Drawing.Point(171, 62)
+        Me.labHeight.Name = "labHeight"
+        Me.labHeight.Size = New System.Drawing.Size(60, 15)
+        Me.labHeight.TabIndex = 56
+        Me.labHeight.Text = "높이"
+        Me.labHeight.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'labType
         '
@@ -480,17 +480,17 @@ Partial Class frmMain
         Me.labPlateName.TabIndex = 100
         Me.labPlateName.Text = "번호판 인식"
         '
-        'labHeight
+        'labPlateNo
         '
-        Me.labHeight.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
-        Me.labHeight.Font = New System.Drawing.Font("굴림", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(129, Byte))
-        Me.labHeight.ForeColor = System.Drawing.Color.White
-        Me.labHeight.Location = New System.Drawing.Point(10, 79)
-        Me.labHeight.Name = "labHeight"
-        Me.labHeight.Size = New System.Drawing.Size(60, 15)
-        Me.labHeight.TabIndex = 58
-        Me.labHeight.Text = "인식"
-        Me.labHeight.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.labPlateNo.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.labPlateNo.Font = New System.Drawing.Font("굴림", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(129, Byte))
+        Me.labPlateNo.ForeColor = System.Drawing.Color.White
+        Me.labPlateNo.Location = New System.Drawing.Point(10, 79)
+        Me.labPlateNo.Name = "labPlateNo"
+        Me.labPlateNo.Size = New System.Drawing.Size(60, 15)
+        Me.labPlateNo.TabIndex = 58
+        Me.labPlateNo.Text = "인식"
+        Me.labPlateNo.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'labWidth
         '
@@ -528,17 +528,17 @@ Partial Class frmMain
         Me.labPlateFrame.TabIndex = 49
         Me.labPlateFrame.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        'labName
+        'labClass
         '
-        Me.labName.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
-        Me.labName.Font = New System.Drawing.Font("굴림", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(129, Byte))
-        Me.labName.ForeColor = System.Drawing.Color.White
-        Me.labName.Location = New System.Drawing.Point(10, 28)
-        Me.labName.Name = "labName"
-        Me.labName.Size = New System.Drawing.Size(60, 15)
-        Me.labName.TabIndex = 62
-        Me.labName.Text = "구분"
-        Me.labName.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.labClass.BackColor = System.Drawing.Color.FromArgb(CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.labClass.Font = New System.Drawing.Font("굴림", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(129, Byte))
+        Me.labClass.ForeColor = System.Drawing.Color.White
+        Me.labClass.Location = New System.Drawing.Point(10, 28)
+        Me.labClass.Name = "labClass"
+        Me.labClass.Size = New System.Drawing.Size(60, 15)
+        Me.labClass.TabIndex = 62
+        Me.labClass.Text = "구분"
+        Me.labClass.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'txtLanport2
         '
@@ -1222,7 +1222,7 @@ Partial Class frmMain
     Friend WithEvents txtLanport1 As System.Windows.Forms.TextBox
     Friend WithEvents txtClass As System.Windows.Forms.Label
     Friend WithEvents txtCamera As System.Windows.Forms.TextBox
-    Friend WithEvents labClass As Label
+    Friend WithEvents labName As Label
     Friend WithEvents txtName As Label
     Friend WithEvents txtPlateNo As Label
     Friend WithEvents txtType As Label
@@ -1230,13 +1230,13 @@ Partial Class frmMain
     Friend WithEvents txtWidth As Label
     Friend WithEvents txtSpeed As Label
     Friend WithEvents labPlateName As Label
+    Friend WithEvents labPlateNo As Label
     Friend WithEvents labHeight As Label
-    Friend WithEvents labLux As Label
     Friend WithEvents labWidth As Label
     Friend WithEvents labType As Label
     Friend WithEvents labSpeed As Label
     Friend WithEvents labPlateFrame As Label
-    Friend WithEvents labName As Label
+    Friend WithEvents labClass As Label
     Friend WithEvents panSystem As System.Windows.Forms.Panel
     Friend WithEvents labSystemName As System.Windows.Forms.Label
     Friend WithEvents labSystemFrame As System.Windows.Forms.Label
